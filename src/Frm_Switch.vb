@@ -1,0 +1,70 @@
+Public Class Frm_Switch
+
+    ''' <summary>
+    ''' The Handles clause binds this to this form; the Frm_Mains name has no effect.
+    ''' </summary>
+    Private Sub Frm_Mains_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
+        'When form visible , will run this part.
+        If Me.Enabled Then
+            If ReadValueFlag Then
+                ReadValue()
+            Else
+                WriteValue()
+            End If
+        End If
+    End Sub
+
+    Private Sub Frm_Mains_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Closing writes the edited values back to the table.
+        WriteValue()
+    End Sub
+
+    Private Sub Frm_Mains_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Linguister()
+        ReadValue() 'Read parameter from controller to objects
+    End Sub
+
+    Private Sub ReadValue()
+        'Read parameters from controller to objects
+        Try
+            ' Slot 4 holds the transfer delay and slot 18 the close time. The designer gives both
+            ' a scale of 10 and one decimal, with track maxima of 999 and 100 against ranges of
+            ' 99.9 s and 10.0 s.
+            EditConfig_1.CValue = BigConfig_1000.ConfigList(4).IndataValue
+            EditConfig_2.CValue = BigConfig_1000.ConfigList(18).IndataValue
+        Catch ex As Exception
+            MsgBox(Me.Text & " - ReadValue() Error!", MsgBoxStyle.Information, "提示")
+        End Try
+    End Sub
+
+    Private Sub WriteValue()
+        'Write control parameter from pc to controller for configure
+        Try
+            BigConfig_1000.ConfigList(4).IndataValue = EditConfig_1.CValue
+            BigConfig_1000.ConfigList(18).IndataValue = EditConfig_2.CValue
+        Catch ex As Exception
+            MsgBox(Me.Text & " - WriteValue() Error!", MsgBoxStyle.Information, "提示")
+        End Try
+    End Sub
+
+
+    Public Sub Linguister()
+        'After form to be created , will run this part
+        If SmartGen.Common.Language = SmartGen.Common._Language.Language_Chinese Then
+            GroupBox6.Text = "开关"
+            EditConfig_1.CName = "开关转换延时"
+            EditConfig_2.CName = "合闸时间"
+
+        ElseIf SmartGen.Common.Language = SmartGen.Common._Language.Language_Taiwan Then
+            GroupBox6.Text = "開關"
+            EditConfig_1.CName = "開關轉換延時"
+            EditConfig_2.CName = "合閘時間"
+
+        Else
+            GroupBox6.Text = "Switch Settings"
+            EditConfig_1.CName = "Transfer Delay"
+            EditConfig_2.CName = "Close Time"
+        End If
+
+    End Sub
+End Class
