@@ -12,8 +12,8 @@ Module Define_MGC120
     ''' <summary>
     ''' Starts as Nothing, unlike CurrentMonitorContr, which is created here.
     ''' </summary>
-    Public CurrentContr As SmartGen.Common
-    Public CurrentMonitorContr As New SmartGen.Common
+    Public CurrentContr As NorleNix.Common
+    Public CurrentMonitorContr As New NorleNix.Common
 
     ''' <summary>
     ''' One byte per status group: its ten entries match the ten JianKong groups, and each byte
@@ -29,7 +29,7 @@ Module Define_MGC120
     ''' </summary>
     Public JZSJData(9) As UInt16
     Public JZDataBuf() As Long
-    Public InData() As UInt16
+    Public InData() As UInt16 = {}
     Public BigConfig_1000 As BigConfig
     Public BigConfig_1063 As BigConfig
     Public BigConfig_2000 As BigConfig

@@ -49,7 +49,7 @@ Public Class Frm_Calibrate_VoltCurrent
         My.Settings.BatVolts = NumericUpDown17.Value
     End Sub
     Public Sub Linguister()
-        If Language = _Language.CHS Then
+        If Language = _Language.CHN Then
             Me.GroupBox4.Text = "市电电压"
             Me.Button1.Text = "设置"
             Me.Button30.Text = "默认值"
@@ -67,7 +67,7 @@ Public Class Frm_Calibrate_VoltCurrent
             Me.Button15.Text = "设置"
             Me.Button32.Text = "默认值"
             Me.Label30.Text = "电池电压"
-        ElseIf Language = _Language.CHT Then
+        ElseIf Language = _Language.TW Then
             Me.GroupBox4.Text = "市電電壓"
             Me.Button1.Text = "设置"
             Me.Button30.Text = "默认值"

@@ -61,7 +61,7 @@ Public Class Frm_Mains
 
     Public Sub Linguister()
         'After form to be created , will run this part
-        If SmartGen.Common.Language = SmartGen.Common._Language.Language_Chinese Then
+        If NorleNix.Common.Language = NorleNix.Common._Language.CHN Then
             GroupBox6.Text = "市电"
             Label1.Text = "市电选项"
             EditConfig_1.CName = "市电正常延时"
@@ -69,7 +69,7 @@ Public Class Frm_Mains
             EditConfig_3.CName = "市电欠压阈值"
             EditConfig_4.CName = "市电过压阈值"
 
-        ElseIf SmartGen.Common.Language = SmartGen.Common._Language.Language_Taiwan Then
+        ElseIf NorleNix.Common.Language = NorleNix.Common._Language.TW Then
             GroupBox6.Text = "市電"
             Label1.Text = "市電選項"
             EditConfig_1.CName = "市電正常延時"

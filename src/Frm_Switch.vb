@@ -50,12 +50,12 @@ Public Class Frm_Switch
 
     Public Sub Linguister()
         'After form to be created , will run this part
-        If SmartGen.Common.Language = SmartGen.Common._Language.Language_Chinese Then
+        If NorleNix.Common.Language = NorleNix.Common._Language.CHN Then
             GroupBox6.Text = "开关"
             EditConfig_1.CName = "开关转换延时"
             EditConfig_2.CName = "合闸时间"
 
-        ElseIf SmartGen.Common.Language = SmartGen.Common._Language.Language_Taiwan Then
+        ElseIf NorleNix.Common.Language = NorleNix.Common._Language.TW Then
             GroupBox6.Text = "開關"
             EditConfig_1.CName = "開關轉換延時"
             EditConfig_2.CName = "合閘時間"

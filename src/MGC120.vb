@@ -21,9 +21,9 @@ Public Class MGC120
     Public Overrides Sub LoadTree(ByRef TV As TreeView)
         TV.Nodes.Clear()
         ' Node keys must match the names handled in TreeViewEvents. Only the display text changes
-        ' by language. The traditional Chinese tree has no "Mains" node.
+        ' by language.
         Select Case (Language)
-            Case _Language.Chinese
+            Case _Language.CHN
                 TV.Nodes.Add("Config", "模块配置")
                 With TV.Nodes("Config").Nodes
                     .Add("Module", "模块设置")
@@ -43,11 +43,13 @@ Public Class MGC120
                 TV.Nodes.Add("Adjust", "数据校准")
                 With TV.Nodes("Adjust").Nodes
                     .Add("TimeAdjust", "累计数据") '累计数据
+                    .Add("DataAdjust", "校准")
                 End With
-            Case _Language.TraditionalChinese
+            Case _Language.TW
                 TV.Nodes.Add("Config", "模塊配置")
                 With TV.Nodes("Config").Nodes
                     .Add("Module", "模塊設置")
+                    .Add("Mains", "市電")
                     .Add("Gens", "發電")
                     .Add("Timer", "定時器設置")
                     .Add("Engine", "發動機設置")
@@ -64,6 +66,7 @@ Public Class MGC120
                 TV.Nodes.Add("Adjust", "數據校準")
                 With TV.Nodes("Adjust").Nodes
                     .Add("TimeAdjust", "累計數據") '累計數據
+                    .Add("DataAdjust", "校準")
                 End With
             Case Else
                 TV.Nodes.Add("Config", "Module")
@@ -85,6 +88,7 @@ Public Class MGC120
                 TV.Nodes.Add("Adjust", "Module Calibrate")
                 With TV.Nodes("Adjust").Nodes
                     .Add("TimeAdjust", "Accumulation") '累计数据
+                    .Add("DataAdjust", "Calibration")
                 End With
         End Select
         TV.ExpandAll()
@@ -134,8 +138,6 @@ Public Class MGC120
         ' The caption comes from the node text, so it follows the tree's language.
         fr.Text = e.Node.Text
         fr.AutoScroll = True
-        fr.AutoSize = True
-        fr.AutoSizeMode = Windows.Forms.AutoSizeMode.GrowAndShrink
         fr.MdiParent = Frm_MDI
         fr.ControlBox = False '不显示控件，固定窗体大小
         fr.WindowState = FormWindowState.Maximized

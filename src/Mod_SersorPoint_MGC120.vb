@@ -1,5 +1,5 @@
-Imports SmartGen
-Imports SmartGen.Common
+Imports NorleNix
+Imports NorleNix.Common
 Module Mod_SersorPoint_MGC120
 
 
