@@ -318,6 +318,11 @@ Public Class MGC120
                 End If
                 n += 1
             End While
+            ' The open page shows the converted values first, so that SaveFile's toggle, which takes
+            ' the page's values into the table, keeps them.
+            ReadValueFlag = True
+            fr.Enabled = False
+            fr.Enabled = True
             ' The built name ends in ".hgm", so it always passes SaveFile's extension check.
             If Me.SaveFile(tempfilename & "_" & n & ".hgm") Then
                 Return True

@@ -4,13 +4,22 @@ Namespace UserControl
     Public Class EditConfig_
         Inherits System.Windows.Forms.UserControl
 
+        ''' <summary>Under Mono, typed text reaches Value only on Enter; Commit takes it in at once.</summary>
+        Private Class NumberBox
+            Inherits NumericUpDown
+
+            Public Sub Commit()
+                ValidateEditText()
+            End Sub
+        End Class
+
         Public Enum CVType
             TypeNum
             TypeTime
         End Enum
 
         Private ReadOnly NameLabel As New Label With {.Location = New Point(0, 4), .Size = New Size(220, 20)}
-        Private ReadOnly Number As New NumericUpDown With {.Location = New Point(225, 0), .Size = New Size(90, 22)}
+        Private ReadOnly Number As New NumberBox With {.Location = New Point(225, 0), .Size = New Size(90, 22)}
         Private ReadOnly UnitLabel As New Label With {.Location = New Point(320, 4), .Size = New Size(45, 20)}
         Private ReadOnly RangeLabel As New Label With {.Location = New Point(370, 4), .Size = New Size(150, 20)}
         Private ValueScale As Long = 1
@@ -101,9 +110,11 @@ Namespace UserControl
 
         Public Property CValue As Long
             Get
+                Number.Commit()
                 Return CLng(Number.Value * ValueScale)
             End Get
             Set(ByVal value As Long)
+                Number.Commit()
                 Number.Value = CDec(value) / ValueScale
             End Set
         End Property

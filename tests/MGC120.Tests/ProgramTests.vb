@@ -117,7 +117,7 @@ Public Class ProgramTests
         Directory.CreateDirectory(dir)
         Dim source As String = Path.Combine(dir, "conf.txt")
         Dim text As String = "MGC120    " & String.Concat(Enumerable.Range(1, 95).Select(Function(i) i.ToString().PadLeft(5)))
-        Open("TimeAdjust")
+        Open("Timer")
         Try
             OnUI(Sub()
                      Assert.True(CurrentContr.ConvertConfigFile(source, text))
@@ -129,9 +129,12 @@ Public Class ProgramTests
                      Dim xml As New Xml.XmlDocument
                      xml.Load(Path.Combine(dir, "conf_2.hgm"))
                      Assert.Equal("54", xml.SelectSingleNode("//Config_1000/N0054").Attributes("Value").Value)
+                     Assert.Equal("7", xml.SelectSingleNode("//Config_1000/N0007").Attributes("Value").Value)
+                     Assert.Equal(7, CInt(DirectCast(fr, Frm_Timer).EditConfig_1.CValue))
                      Assert.Equal("95", xml.SelectSingleNode("//Config_1063/N0032").Attributes("Value").Value)
                  End Sub)
         Finally
+            Open("TimeAdjust")
             Defaults()
         End Try
     End Sub
