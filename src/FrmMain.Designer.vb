@@ -174,7 +174,7 @@ Partial Class FrmMain
         '
         'FrmMain
         '
-        Me.ClientSize = New System.Drawing.Size(984, 654)
+        Me.ClientSize = New System.Drawing.Size(1200, 720)
         Me.Controls.Add(Me.ProgressBar1)
         Me.Controls.Add(Me.TopLable)
         Me.Controls.Add(Me.TreeView1)

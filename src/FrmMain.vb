@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.IO.Ports
-
 ''' <summary>
 ''' Main window: hosts the controller class, its settings tree and pages, and runs its polling cycle.
 ''' </summary>
@@ -29,7 +26,7 @@ Public Class FrmMain
 
         ' The text goes in before the items, so that it selects none of them and connects once.
         ComboPort.Text = InitValue(2)
-        ComboPort.Items.AddRange(SerialPort.GetPortNames())
+        ComboPort.Items.AddRange(IO.Ports.SerialPort.GetPortNames())
         ComboPort.Items.Add("USB")
         Connect()
         Timer1.Enabled = True
@@ -102,7 +99,7 @@ Public Class FrmMain
     Private Sub MenuConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuConvert.Click
         Using dlg As New OpenFileDialog With {.Filter = "*.txt|*.txt|*.*|*.*"}
             If dlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
-            If Not CurrentContr.ConvertConfigFile(dlg.FileName, File.ReadAllText(dlg.FileName)) Then
+            If Not CurrentContr.ConvertConfigFile(dlg.FileName, IO.File.ReadAllText(dlg.FileName)) Then
                 MsgBox(Info(info_Text.写入数据失败), MsgBoxStyle.Information, Info(info_Text.提示))
             End If
         End Using

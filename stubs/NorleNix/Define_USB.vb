@@ -1,16 +1,15 @@
 ' Stand-in for the vendor library's USB HID channel to the controller. No USB device can be had
 ' here, so the reports travel over the line named by $MGC120_PORT (the controller stand-in's end).
-Imports System.IO.Ports
 
 Namespace NorleNix
     Public Module Define_USB
-        Private Line As SerialPort
+        Private Line As IO.Ports.SerialPort
 
         Private Function OpenLine() As Boolean
             If Line Is Nothing Then
                 Dim name As String = Environment.GetEnvironmentVariable("MGC120_PORT")
                 If String.IsNullOrEmpty(name) Then Return False
-                Line = New SerialPort(name)
+                Line = New IO.Ports.SerialPort(name)
             End If
             If Not Line.IsOpen Then Line.Open()
             Return True

@@ -1,8 +1,5 @@
 ' Stand-in for the vendor library's LanguageHelper module: switches the program's language and
 ' culture, and picks a text by language.
-Imports System.ComponentModel
-Imports System.Globalization
-Imports System.Threading
 
 Namespace NorleNix
     Public Module LanguageHelper

@@ -1,5 +1,3 @@
-Imports NorleNix
-
 ''' <summary>
 ''' The jobs that talk to the controller stand-in on $MGC120_PORT (J3, J5, J6, J11), and the
 ''' exchange's failure paths.

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports NorleNix
-
 ''' <summary>The settings pages (J4) and the status and accumulation pages (J9, J10).</summary>
 Public Class PageTests
 

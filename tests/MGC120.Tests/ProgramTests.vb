@@ -1,5 +1,3 @@
-Imports NorleNix
-
 ''' <summary>Start, tree and pages, languages, .hgm files, conversion (J1, J2, J7, J8).</summary>
 Public Class ProgramTests
 
