@@ -307,6 +307,18 @@ Err_Handle:
             Return info_Text_E(inftxt)
         End If
     End Function
+    ''' <summary>Shows the table's value of each Config_1000 entry keys(i) in edits(i).</summary>
+    Public Sub ShowEntries(ByVal keys() As Config_1000, ByVal edits() As UserControl.EditConfig_)
+        For i As Integer = 0 To keys.Length - 1
+            edits(i).CValue = BigConfig_1000.ConfigList(keys(i)).IndataValue
+        Next
+    End Sub
+    ''' <summary>Takes the value of each edits(i) into the table's Config_1000 entry keys(i).</summary>
+    Public Sub TakeEntries(ByVal keys() As Config_1000, ByVal edits() As UserControl.EditConfig_)
+        For i As Integer = 0 To keys.Length - 1
+            BigConfig_1000.ConfigList(keys(i)).IndataValue = edits(i).CValue
+        Next
+    End Sub
     Public Sub AddComboItem(ByRef Combo As System.Windows.Forms.ComboBox, ByVal Str_C() As String, ByVal Str_TW() As String, ByVal Str_E() As String)
         Combo.Items.Clear()
         If NorleNix.Common.Language = _Language.CHN Then

@@ -31,10 +31,7 @@ Public Class Frm_Gens
 
     Private Sub ReadValue()
         Try
-            Dim ed() As UserControl.EditConfig_ = Edits()
-            For i As Integer = 0 To Keys.Length - 1
-                ed(i).CValue = BigConfig_1000.ConfigList(Keys(i)).IndataValue
-            Next
+            ShowEntries(Keys, Edits())
         Catch ex As Exception
             MsgBox(Me.Text & " - ReadValue() Error!", MsgBoxStyle.Information, "提示")
         End Try
@@ -42,10 +39,7 @@ Public Class Frm_Gens
 
     Private Sub WriteValue()
         Try
-            Dim ed() As UserControl.EditConfig_ = Edits()
-            For i As Integer = 0 To Keys.Length - 1
-                BigConfig_1000.ConfigList(Keys(i)).IndataValue = ed(i).CValue
-            Next
+            TakeEntries(Keys, Edits())
         Catch ex As Exception
             MsgBox(Me.Text & " - WriteValue() Error!", MsgBoxStyle.Information, "提示")
         End Try

@@ -28,10 +28,7 @@ Public Class Frm_Module
 
     Private Sub ReadValue()
         Try
-            Dim ed() As UserControl.EditConfig_ = Edits()
-            For i As Integer = 0 To Keys.Length - 1
-                ed(i).CValue = BigConfig_1000.ConfigList(Keys(i)).IndataValue
-            Next
+            ShowEntries(Keys, Edits())
             CheckBox1.Checked = IFWriteContrPassword
         Catch ex As Exception
             MsgBox(Me.Text & " - ReadValue() Error!", MsgBoxStyle.Information, "提示")
@@ -40,10 +37,7 @@ Public Class Frm_Module
 
     Private Sub WriteValue()
         Try
-            Dim ed() As UserControl.EditConfig_ = Edits()
-            For i As Integer = 0 To Keys.Length - 1
-                BigConfig_1000.ConfigList(Keys(i)).IndataValue = ed(i).CValue
-            Next
+            TakeEntries(Keys, Edits())
             IFWriteContrPassword = CheckBox1.Checked
         Catch ex As Exception
             MsgBox(Me.Text & " - WriteValue() Error!", MsgBoxStyle.Information, "提示")
