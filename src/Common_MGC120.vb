@@ -172,7 +172,7 @@ Module Common_MGC120
                 ' ByteNum from the caller. Nothing is read and the result is False.
                 If ByteNum = 0 Then Return ReadOK
 
-                ReDim Preserve DataBuf(ByteNum - 1)
+                ReDim DataBuf(ByteNum - 1)
 
                 ' The Elapsed handler sets Tmr_Rxd_Flag after 2 s, which ends the wait. DoEvents
                 ' keeps the window responsive while polling.

@@ -150,8 +150,9 @@ Public Class ControllerTests
                  Com_Err = False
                  Assert.True(ReadWriteData(ModAddr, 3, 1000, 1, 0))
                  Assert.False(Common.ComData_Err)
-                 ' The controller answers function 2 with an exception, never with the 7 bytes awaited.
-                 Assert.False(ReadWriteData(ModAddr, 2, 0, 8, 7))
+                 ' The controller answers function 2 with an exception, never with the 10 bytes awaited,
+                 ' which is longer than the request, so a request left in the buffer would pass the CRC.
+                 Assert.False(ReadWriteData(ModAddr, 2, 0, 8, 10))
                  Assert.True(ComData_Err)
                  Assert.False(Com_Hold)
              End Sub)
