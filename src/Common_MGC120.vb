@@ -228,7 +228,7 @@ Module Common_MGC120
                     System.Windows.Forms.Application.DoEvents()
                 Next
 
-                ReDim Preserve InData(InData.Length + ReadBytes \ 2 - 1 + StartBytes)
+                ReDim Preserve InData(ReadBytes \ 2 - 1 + StartBytes)
 
 
                 If DataBuf(ByteNum - 2) = CRCL And DataBuf(ByteNum - 1) = CRCH Then
@@ -259,6 +259,7 @@ Module Common_MGC120
 
             If DataLeng > MaxDataLeng And FunNum <> &H1 And FunNum <> &H5 And FunNum <> &H6 Then
                 SerialAddr += MaxDataLeng
+                StartBytes += MaxDataLeng
                 DataLeng -= MaxDataLeng
                 ByteNum = 0
             Else

@@ -301,7 +301,8 @@ Public Class MGC120
             Next
 
             For i = 0 To Define_MGC120.BigConfig_2000.ConfigList.Count - 1
-                Define_MGC120.BigConfig_2000.ConfigList(i).IndataValue = CUShort(Val(Mid(tempStr, i * 5 + 11, 5)))
+                ' This block follows the 63 + 32 fields above, so i = 0 reads characters 486 to 490.
+                Define_MGC120.BigConfig_2000.ConfigList(i).IndataValue = CUShort(Val(Mid(tempStr, (i + 95) * 5 + 11, 5)))
             Next
 
             ' The last 4 characters are cut off, which assumes a 4-character extension such as

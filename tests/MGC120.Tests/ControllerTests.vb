@@ -157,4 +157,17 @@ Public Class ControllerTests
                  Assert.False(Com_Hold)
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Exchange_ReadsARangeLongerThanOneBlockIntoOneArrayOfThatLength()
+        SetRegister(1120, 4321)
+        Dim values() As UInt16 = Read(Function()
+                                          Assert.True(ReadWriteData(ModAddr, 3, 1000, 130, 0))
+                                          Return InData
+                                      End Function)
+        Assert.Equal(130, values.Length)
+        Assert.Equal(4321, CInt(values(120)))
+        Assert.Equal(Register(1000), values(0))
+        Assert.Equal(1, InData.Length)
+    End Sub
 End Class

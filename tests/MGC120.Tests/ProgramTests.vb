@@ -114,7 +114,7 @@ Public Class ProgramTests
         Dim dir As String = Path.Combine(Path.GetTempPath(), "mgc120-j8-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Dim source As String = Path.Combine(dir, "conf.txt")
-        Dim text As String = "MGC120    " & String.Concat(Enumerable.Range(1, 95).Select(Function(i) i.ToString().PadLeft(5)))
+        Dim text As String = "MGC120    " & String.Concat(Enumerable.Range(1, 105).Select(Function(i) i.ToString().PadLeft(5)))
         Open("Timer")
         Try
             OnUI(Sub()
@@ -124,6 +124,7 @@ Public Class ProgramTests
                      Assert.True(File.Exists(Path.Combine(dir, "conf_2.hgm")))
                      Assert.Equal(Enumerable.Range(1, 63), BigConfig_1000.ConfigList.Select(Function(c) CInt(c.IndataValue)))
                      Assert.Equal(Enumerable.Range(64, 32), BigConfig_1063.ConfigList.Select(Function(c) CInt(c.IndataValue)))
+                     Assert.Equal(Enumerable.Range(96, 10), BigConfig_2000.ConfigList.Select(Function(c) CInt(c.IndataValue)))
                      Dim xml As New Xml.XmlDocument
                      xml.Load(Path.Combine(dir, "conf_2.hgm"))
                      Assert.Equal("54", xml.SelectSingleNode("//Config_1000/N0054").Attributes("Value").Value)
