@@ -1,9 +1,6 @@
 Public Class Frm_Switch
 
-    ''' <summary>
-    ''' The Handles clause binds this to this form; the Frm_Mains name has no effect.
-    ''' </summary>
-    Private Sub Frm_Mains_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
+    Private Sub Frm_Switch_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
         'When form visible , will run this part.
         If Me.Enabled Then
             If ReadValueFlag Then
@@ -14,12 +11,12 @@ Public Class Frm_Switch
         End If
     End Sub
 
-    Private Sub Frm_Mains_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Frm_Switch_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Closing writes the edited values back to the table.
         WriteValue()
     End Sub
 
-    Private Sub Frm_Mains_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Switch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Linguister()
         ReadValue() 'Read parameter from controller to objects
     End Sub
