@@ -501,7 +501,7 @@ Err_Handle:
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function ReadModulePassword() As ReadPWResult
-        If Not ReadWriteData(ModAddr, 3, Addr_Config_1000 + 53, 1, 0) Then Return ReadPWResult.通讯失败
+        If Not ReadWriteData(ModAddr, 3, Addr_Config_1000 + Config_1000.口令, 1, 0) Then Return ReadPWResult.通讯失败
         ModPassword = InData(0)
         ' The outcome then depends only on the dialog's DialogResult.
         If ModPassword <> ContrPassword Then

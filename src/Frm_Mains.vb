@@ -29,14 +29,12 @@ Public Class Frm_Mains
     Private Sub ReadValue()
         'Read parameters from controller to objects
         Try
-            ' The ConfigList slots are 5 for the mains option, 0 for the normal delay, 1 for the
-            ' abnormal delay, 2 for under-volt and 3 for over-volt. A throw here skips every later
-            ' slot.
-            ComboBox1.SelectedIndex = BigConfig_1000.ConfigList(5).IndataValue
-            EditConfig_1.CValue = BigConfig_1000.ConfigList(0).IndataValue
-            EditConfig_2.CValue = BigConfig_1000.ConfigList(1).IndataValue
-            EditConfig_3.CValue = BigConfig_1000.ConfigList(2).IndataValue
-            EditConfig_4.CValue = BigConfig_1000.ConfigList(3).IndataValue
+            ' A throw here skips every later entry.
+            ComboBox1.SelectedIndex = BigConfig_1000.ConfigList(Config_1000.市电不检测选项).IndataValue
+            EditConfig_1.CValue = BigConfig_1000.ConfigList(Config_1000.市电正常延时).IndataValue
+            EditConfig_2.CValue = BigConfig_1000.ConfigList(Config_1000.市电异常延时).IndataValue
+            EditConfig_3.CValue = BigConfig_1000.ConfigList(Config_1000.市电欠压阈值).IndataValue
+            EditConfig_4.CValue = BigConfig_1000.ConfigList(Config_1000.市电过压阈值).IndataValue
 
         Catch ex As Exception
             MsgBox(Me.Text & " - ReadValue() Error!", MsgBoxStyle.Information, "提示")
@@ -48,11 +46,11 @@ Public Class Frm_Mains
         Try
             ' The combo index is stored as the value, so the item order must match the stored
             ' codes. With nothing selected, -1 is written.
-            BigConfig_1000.ConfigList(5).IndataValue = ComboBox1.SelectedIndex
-            BigConfig_1000.ConfigList(0).IndataValue = EditConfig_1.CValue
-            BigConfig_1000.ConfigList(1).IndataValue = EditConfig_2.CValue
-            BigConfig_1000.ConfigList(2).IndataValue = EditConfig_3.CValue
-            BigConfig_1000.ConfigList(3).IndataValue = EditConfig_4.CValue
+            BigConfig_1000.ConfigList(Config_1000.市电不检测选项).IndataValue = ComboBox1.SelectedIndex
+            BigConfig_1000.ConfigList(Config_1000.市电正常延时).IndataValue = EditConfig_1.CValue
+            BigConfig_1000.ConfigList(Config_1000.市电异常延时).IndataValue = EditConfig_2.CValue
+            BigConfig_1000.ConfigList(Config_1000.市电欠压阈值).IndataValue = EditConfig_3.CValue
+            BigConfig_1000.ConfigList(Config_1000.市电过压阈值).IndataValue = EditConfig_4.CValue
         Catch ex As Exception
             MsgBox(Me.Text & " - WriteValue() Error!", MsgBoxStyle.Information, "提示")
         End Try

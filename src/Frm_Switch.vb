@@ -24,11 +24,10 @@ Public Class Frm_Switch
     Private Sub ReadValue()
         'Read parameters from controller to objects
         Try
-            ' Slot 4 holds the transfer delay and slot 18 the close time. The designer gives both
-            ' a scale of 10 and one decimal, with track maxima of 999 and 100 against ranges of
-            ' 99.9 s and 10.0 s.
-            EditConfig_1.CValue = BigConfig_1000.ConfigList(4).IndataValue
-            EditConfig_2.CValue = BigConfig_1000.ConfigList(18).IndataValue
+            ' The designer gives both entries a scale of 10 and one decimal, with track maxima of 999
+            ' and 100 against ranges of 99.9 s and 10.0 s.
+            EditConfig_1.CValue = BigConfig_1000.ConfigList(Config_1000.开关转换间隔).IndataValue
+            EditConfig_2.CValue = BigConfig_1000.ConfigList(Config_1000.合闸时间).IndataValue
         Catch ex As Exception
             MsgBox(Me.Text & " - ReadValue() Error!", MsgBoxStyle.Information, "提示")
         End Try
@@ -37,8 +36,8 @@ Public Class Frm_Switch
     Private Sub WriteValue()
         'Write control parameter from pc to controller for configure
         Try
-            BigConfig_1000.ConfigList(4).IndataValue = EditConfig_1.CValue
-            BigConfig_1000.ConfigList(18).IndataValue = EditConfig_2.CValue
+            BigConfig_1000.ConfigList(Config_1000.开关转换间隔).IndataValue = EditConfig_1.CValue
+            BigConfig_1000.ConfigList(Config_1000.合闸时间).IndataValue = EditConfig_2.CValue
         Catch ex As Exception
             MsgBox(Me.Text & " - WriteValue() Error!", MsgBoxStyle.Information, "提示")
         End Try

@@ -227,11 +227,11 @@ Module MainWork
 	End Sub
 
 	''' <summary>
-	''' Clears the password-write flag and returns config entry 53 to its initial value.
+	''' Clears the password-write flag and returns the password entry to its initial value.
 	''' </summary>
 	Sub RestoreInitPassword()
 		IFWriteContrPassword = False
-		BigConfig_1000.ConfigList(53).IndataValue = BigConfig_1000.ConfigList(53).InitValue
+		BigConfig_1000.ConfigList(Config_1000.口令).IndataValue = BigConfig_1000.ConfigList(Config_1000.口令).InitValue
 	End Sub
 
 End Module
