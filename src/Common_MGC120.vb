@@ -420,9 +420,9 @@ Err_Handle:
         Dim pointer As Short
         Try
             ProgressBar.Value = 40
-            ' Register 10000 holds the entry count and register 10001 holds the pointer. Each
-            ' entry then takes 4 registers starting at 10002.
-            If Not ReadWriteData(ModAddr, 3, 10000, 2, 0) Then Return False
+            ' EventAddr holds the entry count and the register after it the pointer. Each entry
+            ' then takes 4 registers starting at EventAddr + 2.
+            If Not ReadWriteData(ModAddr, 3, EventAddr, 2, 0) Then Return False
             ProgressBar.Value = 60
             Count = InData(0)
             pointer = InData(1)
@@ -432,7 +432,7 @@ Err_Handle:
                 Return True
             End If
             ReDim EventRecord(Count - 1)
-            If Not ReadWriteData(ModAddr, 3, 10002, 4 * Count, 0) Then Return False
+            If Not ReadWriteData(ModAddr, 3, EventAddr + 2, 4 * Count, 0) Then Return False
             ProgressBar.Value = 85
             j = 0
             For i = 0 To Count * 4 - 1 Step 4
@@ -489,8 +489,8 @@ Err_Handle:
 
         ' For function 6 the DataLeng slot is sent as the value, so both registers are written as
         ' 0.
-        If Not ReadWriteData(0, 6, 10000, 0, 0) Then Return False
-        If Not ReadWriteData(0, 6, 10001, 0, 0) Then Return False
+        If Not ReadWriteData(0, 6, EventAddr, 0, 0) Then Return False
+        If Not ReadWriteData(0, 6, EventAddr + 1, 0, 0) Then Return False
 
         RaiseEvent Clear_Event()
         Return True
@@ -582,14 +582,14 @@ Err_Handle:
     Public Function ReadMoudleInfo() As Boolean
         ' Sixteen input registers: 0 to 9 hold a 20-character name and 10 to 14 a 10-character
         ' version, low byte first in each register.
-        If Not ReadWriteData(ModAddr, 4, 0, 16, 0) Then WorkNum = 0 : Return False
+        If Not ReadWriteData(ModAddr, 4, Addr_ModuleInfo_Fun04, ModuleInfo_Fun04.总数, 0) Then WorkNum = 0 : Return False
         If ErrorFunNumFlag Then Return False
         Dim str As String = Nothing, j As Integer, curWorkNum As UInt16
-        For j = 0 To 9
+        For j = ModuleInfo_Fun04.模块名称1 To ModuleInfo_Fun04.模块名称10
             str = str & Chr(InData(j) And &HFF)
             str = str & Chr(InData(j) >> 8)
         Next
-        curWorkNum = InData(15)
+        curWorkNum = InData(ModuleInfo_Fun04.模块型号)
         str = Trim(str)
         NorleNix.Common.CurrentDiffName = str
         Dim defDiffName As String = Trim(str)
@@ -600,7 +600,7 @@ Err_Handle:
         End If
 
         str = ""
-        For j = 10 To 14
+        For j = ModuleInfo_Fun04.版本号1 To ModuleInfo_Fun04.版本号5
             str = str & Chr(InData(j) And &HFF)
             str = str & Chr(InData(j) >> 8)
         Next

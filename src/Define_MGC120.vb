@@ -19,15 +19,15 @@ Module Define_MGC120
     ''' One byte per status group: its ten entries match the ten JianKong groups, and each byte
     ''' carries the eight flags of its JianKong n enum.
     ''' </summary>
-    Public RealTimeByteData(9) As Byte
+    Public RealTimeByteData(JianKong.总数 - 1) As Byte
     ''' <summary>
-    ''' 58 words, one per Monitor member (Monitor.总数 = 58), indexed in Monitor's order.
+    ''' One word per Monitor member, indexed in Monitor's order.
     ''' </summary>
-    Public RealTimeData(57) As UInt16
+    Public RealTimeData(Monitor.总数 - 1) As UInt16
     ''' <summary>
     ''' Ten words, one per Adjust member, matching the 2000 block.
     ''' </summary>
-    Public JZSJData(9) As UInt16
+    Public JZSJData(Adjust.总数 - 1) As UInt16
     Public JZDataBuf() As Long
     Public InData() As UInt16 = {}
     Public BigConfig_1000 As BigConfig

@@ -145,8 +145,7 @@ Public Class Frm_Calibrate_VoltCurrent
     End Sub
 
     ''' <summary>
-    ''' Runs every 500 ms. Each element of RValue and RXishu shares its index with JZSJData and the
-    ''' write offset: mains 0, generator 3, temperature 6, oil 7, battery 9.
+    ''' Runs every 500 ms.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If ComData_Err Then
@@ -154,22 +153,22 @@ Public Class Frm_Calibrate_VoltCurrent
 
         Else
             Me.Panel1.Enabled = True
-            Me.Label1.Text = RealTimeData(0)
+            Me.Label1.Text = RealTimeData(Monitor.市电UA)
             ' Mains and generator readings are compared in whole units. The sensor and battery
             ' readings below are in tenths and are divided by 10 first.
-            DisplayText(Me.Label1, Me.NumericUpDown13.Value, Me.NumericUpDown1.Value, RealTimeData(0))
-            RValue.MainVolt(0) = RealTimeData(0)
-            RXishu.MainVolt(0) = JZSJData(0)
+            DisplayText(Me.Label1, Me.NumericUpDown13.Value, Me.NumericUpDown1.Value, RealTimeData(Monitor.市电UA))
+            RValue.MainVolt(0) = RealTimeData(Monitor.市电UA)
+            RXishu.MainVolt(0) = JZSJData(Adjust.UA1系数)
 
-            Me.Label11.Text = RealTimeData(7)
-            DisplayText(Me.Label11, Me.NumericUpDown16.Value, Me.NumericUpDown6.Value, RealTimeData(7))
-            RValue.GenVolt(0) = RealTimeData(7)
-            RXishu.GenVolt(0) = JZSJData(3)
+            Me.Label11.Text = RealTimeData(Monitor.发电UA)
+            DisplayText(Me.Label11, Me.NumericUpDown16.Value, Me.NumericUpDown6.Value, RealTimeData(Monitor.发电UA))
+            RValue.GenVolt(0) = RealTimeData(Monitor.发电UA)
+            RXishu.GenVolt(0) = JZSJData(Adjust.UA2系数)
 
-            RValue.SensorD(0) = RealTimeData(18)
-            RValue.SensorD(1) = RealTimeData(20)
-            RXishu.SensorD(0) = JZSJData(6)
-            RXishu.SensorD(1) = JZSJData(7)
+            RValue.SensorD(0) = RealTimeData(Monitor.传感器1电阻值)
+            RValue.SensorD(1) = RealTimeData(Monitor.传感器2电阻值)
+            RXishu.SensorD(0) = JZSJData(Adjust.水温电阻型系数)
+            RXishu.SensorD(1) = JZSJData(Adjust.油压电阻型系数)
 
             ' A reading of &H7FFF is shown as "+ + +" and is not compared against the reference.
             If RValue.SensorD(0) = &H7FFF Then
@@ -187,8 +186,8 @@ Public Class Frm_Calibrate_VoltCurrent
                 DisplayText(Me.Label21, Me.NumericUpDown14.Value, Me.NumericUpDown11.Value, Val(Label21.Text))
             End If
 
-            RValue.DCVolt(0) = RealTimeData(24)
-            RXishu.DCVolt(0) = JZSJData(9)
+            RValue.DCVolt(0) = RealTimeData(Monitor.电池电压)
+            RXishu.DCVolt(0) = JZSJData(Adjust.电池电压系数)
 
             Me.Label29.Text = Format(RValue.DCVolt(0) / 10, "#0.0")
             DisplayText(Me.Label29, Me.NumericUpDown17.Value, Me.NumericUpDown15.Value, Val(Label29.Text))
@@ -217,7 +216,7 @@ Public Class Frm_Calibrate_VoltCurrent
             Catch ex As Exception
                 Return
             End Try
-            ComCmd.WriteJZData = 0 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.UA1系数 + Addr_Adjust_2000
             ErrorProvider1.SetError(NumericUpDown1, "")
         End If
     End Sub
@@ -228,7 +227,7 @@ Public Class Frm_Calibrate_VoltCurrent
             ReDim JZDataBuf(0)
             ' 1000 is the default coefficient, the centre of the 700 to 1300 window.
             JZDataBuf(0) = 1000
-            ComCmd.WriteJZData = 0 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.UA1系数 + Addr_Adjust_2000
             ErrorProvider1.Clear()
         End If
     End Sub
@@ -247,7 +246,7 @@ Public Class Frm_Calibrate_VoltCurrent
             Catch ex As Exception
                 Return
             End Try
-            ComCmd.WriteJZData = 3 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.UA2系数 + Addr_Adjust_2000
             ErrorProvider1.SetError(NumericUpDown6, "")
         End If
      
@@ -258,7 +257,7 @@ Public Class Frm_Calibrate_VoltCurrent
         Else
             ReDim JZDataBuf(0)
             JZDataBuf(0) = 1000
-            ComCmd.WriteJZData = 3 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.UA2系数 + Addr_Adjust_2000
             ErrorProvider1.Clear()
         End If
     End Sub
@@ -282,7 +281,7 @@ Public Class Frm_Calibrate_VoltCurrent
             Catch ex As Exception
                 Return
             End Try
-            ComCmd.WriteJZData = 6 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.水温电阻型系数 + Addr_Adjust_2000
             ErrorProvider1.SetError(NumericUpDown20, "")
         End If
     End Sub
@@ -302,7 +301,7 @@ Public Class Frm_Calibrate_VoltCurrent
                 Return
             End Try
 
-            ComCmd.WriteJZData = 7 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.油压电阻型系数 + Addr_Adjust_2000
             ErrorProvider1.SetError(NumericUpDown11, "")
         End If
     End Sub
@@ -317,7 +316,7 @@ Public Class Frm_Calibrate_VoltCurrent
             ReDim JZDataBuf(1)
             JZDataBuf(0) = 0
             JZDataBuf(1) = 0
-            ComCmd.WriteJZData = 6 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.水温电阻型系数 + Addr_Adjust_2000
             ErrorProvider1.Clear()
         End If
     End Sub
@@ -346,7 +345,7 @@ Public Class Frm_Calibrate_VoltCurrent
                 ErrorProvider1.SetError(NumericUpDown11, Common_MGC120.Info(ParaSet.info_Text.误差太大_不能写入))
             End If
 
-            ComCmd.WriteJZData = 6 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.水温电阻型系数 + Addr_Adjust_2000
         End If
     End Sub
 
@@ -369,7 +368,7 @@ Public Class Frm_Calibrate_VoltCurrent
             Catch ex As Exception
                 Return
             End Try
-            ComCmd.WriteJZData = 9 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.电池电压系数 + Addr_Adjust_2000
             ErrorProvider1.SetError(NumericUpDown15, "")
         End If
     End Sub
@@ -379,7 +378,7 @@ Public Class Frm_Calibrate_VoltCurrent
         Else
             ReDim JZDataBuf(0)
             JZDataBuf(0) = 1000
-            ComCmd.WriteJZData = 9 + Addr_Adjust_2000
+            ComCmd.WriteJZData = Adjust.电池电压系数 + Addr_Adjust_2000
             ErrorProvider1.Clear()
         End If
     End Sub

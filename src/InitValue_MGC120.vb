@@ -1,11 +1,10 @@
 Module InitValue_MGC120
     ''' <summary>
-    ''' The bounds are 总数 - 1 of Config_1000 (63), Config_1063 (32) and Adjust (10). A new enum
-    ''' member needs the bound here raised and the count in the matching BigConfig call raised too.
+    ''' One default per member of Config_1000, Config_1063 and Adjust.
     ''' </summary>
-    Public InitValue_Config_1000(62) As UInt16
-    Public InitValue_Config_1063(31) As UInt16
-    Public InitValue_Config_2000(9) As UInt16
+    Public InitValue_Config_1000(Config_1000.总数 - 1) As UInt16
+    Public InitValue_Config_1063(Config_1063.总数 - 1) As UInt16
+    Public InitValue_Config_2000(Adjust.总数 - 1) As UInt16
     ''' <summary>
     ''' Fills the default tables, then builds the three BigConfig objects; BigConfig_1000, _1063 and
     ''' _2000 stay Nothing until this runs. Any index not assigned here keeps the 0 of a new UInt16
@@ -130,8 +129,8 @@ Module InitValue_MGC120
         InitValue_Config_2000(Adjust.电池电压系数) = 1000
         ' Each count equals its array length, giving ranges 1000..1062, 1063..1094 and 2000..2009.
         ' The 1000 block ends just before the 1063 block starts.
-        BigConfig_1000 = New BigConfig(InitValue_Config_1000, Addr_Config_1000, 63, "Config_1000")
-        BigConfig_1063 = New BigConfig(InitValue_Config_1063, Addr_Config_1063, 32, "Config_1063")
-        BigConfig_2000 = New BigConfig(InitValue_Config_2000, Addr_Adjust_2000, 10, "Config_2000")
+        BigConfig_1000 = New BigConfig(InitValue_Config_1000, Addr_Config_1000, Config_1000.总数, "Config_1000")
+        BigConfig_1063 = New BigConfig(InitValue_Config_1063, Addr_Config_1063, Config_1063.总数, "Config_1063")
+        BigConfig_2000 = New BigConfig(InitValue_Config_2000, Addr_Adjust_2000, Adjust.总数, "Config_2000")
     End Sub
 End Module

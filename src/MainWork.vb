@@ -43,7 +43,7 @@ Module MainWork
 				ProgressBar.Value = 0
 				If Com_Err = False Then Com_Refresh = True
 			Case 2
-				If ReadWriteData(ModAddr, 1, 0, 80, &H0) = False Then
+				If ReadWriteData(ModAddr, 1, Addr_JianKong, 80, &H0) = False Then
 					WorkNum = 0
 					Exit Sub
 				End If
@@ -57,11 +57,11 @@ Module MainWork
 				End If
 
 				If ComCmd.ReadMonitorData = True Then
-					If ReadWriteData(ModAddr, 3, 0, 58, 0) = False Then
+					If ReadWriteData(ModAddr, 3, Addr_Monitor, Monitor.总数, 0) = False Then
 						WorkNum = 0
 						Exit Sub
 					Else
-						For i As Int32 = 0 To 57
+						For i As Int32 = 0 To Monitor.总数 - 1
 							RealTimeData(i) = InData(i)
 						Next
 					End If
@@ -75,8 +75,8 @@ Module MainWork
 						If BigConfig_1063.ReadModValue() = False Then WorkNum = 0 : Exit Sub
 					End If
 					If ComCmd.ReadJZData = True Then
-						If ReadWriteData(ModAddr, 3, Addr_Adjust_2000, 10, 0) = False Then WorkNum = 0 : Exit Sub
-						For i As Int32 = 0 To 9 : JZSJData(i) = InData(i) : Next i
+						If ReadWriteData(ModAddr, 3, Addr_Adjust_2000, Adjust.总数, 0) = False Then WorkNum = 0 : Exit Sub
+						For i As Int32 = 0 To Adjust.总数 - 1 : JZSJData(i) = InData(i) : Next i
 					End If
 					' These jumps only skip steps. With no command set, WorkNum stays 2 and steps
 					' 3 to 7 run in turn, each doing nothing unless its own flag is set.
