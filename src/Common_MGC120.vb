@@ -134,7 +134,7 @@ Module Common_MGC120
                 ReDim DataBuf(7)
                 DataBuf(0) = Addr
                 DataBuf(1) = FunNum
-                DataBuf(2) = CUShort(StartAddr + SerialAddr) >> 8
+                DataBuf(2) = (StartAddr + SerialAddr) >> 8
                 DataBuf(3) = (StartAddr + SerialAddr) And &HFF
                 DataBuf(4) = BackAddr >> 8
                 DataBuf(5) = BackAddr And &HFF
@@ -592,8 +592,7 @@ Err_Handle:
         curWorkNum = InData(ModuleInfo_Fun04.模块型号)
         str = Trim(str)
         NorleNix.Common.CurrentDiffName = str
-        Dim defDiffName As String = Trim(str)
-        If defDiffName = "MGC120" Then
+        If str = "MGC120" Then
             CurrentMonitorModuleName = "MGC120"
         Else
             CurrentMonitorModuleName = str

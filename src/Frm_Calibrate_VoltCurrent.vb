@@ -273,7 +273,7 @@ Public Class Frm_Calibrate_VoltCurrent
                 ' Offset in tenths = reference × 10 − reading + current offset. E.g. reference
                 ' 30.0 with reading 290 and offset 5 gives 300 − 290 + 5 = 15. Offsets beyond ±200
                 ' are refused.
-                JZDataBuf(0) = Cuint16(CShort(Cint16(Convert.ToUInt16(Me.NumericUpDown20.Value * 10)) - Cint16(RValue.SensorD(0))) + Cint16(RXishu.SensorD(0)))
+                JZDataBuf(0) = Cuint16(Cint16(Convert.ToUInt16(Me.NumericUpDown20.Value * 10)) - Cint16(RValue.SensorD(0)) + Cint16(RXishu.SensorD(0)))
                 If Cint16(JZDataBuf(0)) > 200 Or Cint16(JZDataBuf(0)) < -200 Then
                     MsgBox(Common_MGC120.Info(ParaSet.info_Text.误差太大_不能写入), MsgBoxStyle.Information, Common_MGC120.Info(ParaSet.info_Text.提示))
                     Return
@@ -292,7 +292,7 @@ Public Class Frm_Calibrate_VoltCurrent
         Else
             ReDim JZDataBuf(0)
             Try
-                JZDataBuf(0) = Cuint16(CShort(Cint16(Convert.ToUInt16(Me.NumericUpDown11.Value * 10)) - Cint16(RValue.SensorD(1))) + Cint16(RXishu.SensorD(1)))
+                JZDataBuf(0) = Cuint16(Cint16(Convert.ToUInt16(Me.NumericUpDown11.Value * 10)) - Cint16(RValue.SensorD(1)) + Cint16(RXishu.SensorD(1)))
                 If Cint16(JZDataBuf(0)) > 200 Or Cint16(JZDataBuf(0)) < -200 Then
                     MsgBox(Common_MGC120.Info(ParaSet.info_Text.误差太大_不能写入), MsgBoxStyle.Information, Common_MGC120.Info(ParaSet.info_Text.提示))
                     Return
@@ -327,7 +327,7 @@ Public Class Frm_Calibrate_VoltCurrent
         Else
             ReDim JZDataBuf(1)
             ' No Try here. Each value is checked on its own.
-            JZDataBuf(0) = Cuint16(CShort(Cint16(Convert.ToUInt16(Me.NumericUpDown20.Value * 10)) - Cint16(RValue.SensorD(0))) + Cint16(RXishu.SensorD(0)))
+            JZDataBuf(0) = Cuint16(Cint16(Convert.ToUInt16(Me.NumericUpDown20.Value * 10)) - Cint16(RValue.SensorD(0)) + Cint16(RXishu.SensorD(0)))
             If Cint16(JZDataBuf(0)) > 200 Or Cint16(JZDataBuf(0)) < -200 Then
                 ' An out-of-range value becomes &HFFFF and is flagged on its box, and both words
                 ' are still sent from offset 6.
@@ -337,7 +337,7 @@ Public Class Frm_Calibrate_VoltCurrent
                 ErrorProvider1.SetError(NumericUpDown20, Common_MGC120.Info(ParaSet.info_Text.误差太大_不能写入))
             End If
 
-            JZDataBuf(1) = Cuint16(CShort(Cint16(Convert.ToUInt16(Me.NumericUpDown11.Value * 10)) - Cint16(RValue.SensorD(1))) + Cint16(RXishu.SensorD(1)))
+            JZDataBuf(1) = Cuint16(Cint16(Convert.ToUInt16(Me.NumericUpDown11.Value * 10)) - Cint16(RValue.SensorD(1)) + Cint16(RXishu.SensorD(1)))
             If Cint16(JZDataBuf(1)) > 200 Or Cint16(JZDataBuf(1)) < -200 Then
                 JZDataBuf(1) = &HFFFF
                 ErrorProvider1.SetIconAlignment(NumericUpDown11, _

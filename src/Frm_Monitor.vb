@@ -107,6 +107,6 @@ Public Class Frm_Monitor
     End Function
 
     Private Sub Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button5.Click
-        NorleNix.Common.ComCmd.RemoteControl = CType(Array.IndexOf(Buttons, sender), Fun_05) + 1
+        NorleNix.Common.ComCmd.RemoteControl = Array.IndexOf(Buttons, sender) + 1
     End Sub
 End Class

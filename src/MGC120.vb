@@ -177,9 +177,8 @@ Public Class MGC120
 
                     writer.WriteStartElement("Config")
                     writer.WriteStartElement(BigConfig_1000.Name)
-                    ' Assigning Nothing sets the counter to 0, so each block's numbering restarts
-                    ' at N0001.
-                    i = Nothing
+                    ' Each block's numbering restarts at N0001.
+                    i = 0
                     For Each c As Config In BigConfig_1000.ConfigList
                         i += 1
                         ' LoadBigConfig ignores these names and maps children by position only, so
@@ -191,7 +190,7 @@ Public Class MGC120
                     writer.WriteEndElement()
 
                     writer.WriteStartElement(BigConfig_1063.Name)
-                    i = Nothing
+                    i = 0
                     For Each c As Config In BigConfig_1063.ConfigList
                         i += 1
                         writer.WriteStartElement("N" & Format(i, "0000"))
@@ -201,7 +200,7 @@ Public Class MGC120
                     writer.WriteEndElement()
 
                     writer.WriteStartElement(BigConfig_2000.Name)
-                    i = Nothing
+                    i = 0
                     For Each c As Config In BigConfig_2000.ConfigList
                         i += 1
                         writer.WriteStartElement("N" & Format(i, "0000"))
@@ -233,7 +232,7 @@ Public Class MGC120
             Dim nodeWriteContrPassword As Xml.XmlNode = xmlDoc.SelectSingleNode("//IFWriteContrPassword")
             ' Without this node the lookup returns Nothing and the catch returns False before any
             ' block is loaded.
-            IFWriteContrPassword = CBool(IIf(Val(nodeWriteContrPassword.InnerText) = 1, True, False))
+            IFWriteContrPassword = (Val(nodeWriteContrPassword.InnerText) = 1)
 
             LoadBigConfig(BigConfig_1000, xmlDoc)
             LoadBigConfig(BigConfig_1063, xmlDoc)
@@ -255,7 +254,7 @@ Public Class MGC120
     End Function
     Private Sub LoadBigConfig(ByRef BigCon As BigConfig, ByVal xmlDoc As Xml.XmlDocument)
 
-        Dim i As Integer = Nothing
+        Dim i As Integer
 
         '找到模块
         Dim node As Xml.XmlNode = xmlDoc.SelectSingleNode("//" & BigCon.Name)
