@@ -579,7 +579,7 @@ Err_Handle:
     ''' <summary>
     ''' 读取模块信息
     ''' </summary>
-    Public Function ReadMoudleInfo() As Boolean
+    Public Function ReadModuleInfo() As Boolean
         ' Sixteen input registers: 0 to 9 hold a 20-character name and 10 to 14 a 10-character
         ' version, low byte first in each register.
         If Not ReadWriteData(ModAddr, 4, Addr_ModuleInfo_Fun04, ModuleInfo_Fun04.总数, 0) Then WorkNum = 0 : Return False

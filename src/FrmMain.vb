@@ -33,7 +33,7 @@ Public Class FrmMain
     End Sub
 
     Private Sub Connect()
-        If OpenCom() AndAlso Not ReadMoudleInfo() Then
+        If OpenCom() AndAlso Not ReadModuleInfo() Then
             MsgBox(Info(info_Text.读取数据失败), MsgBoxStyle.Information, Info(info_Text.提示))
         End If
         ShowStatus()

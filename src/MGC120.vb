@@ -11,7 +11,7 @@ Public Class MGC120
         ContrMonitorName = _Name
         InitValue_MGC120.SetInitvalue()
         '初始化曲线点
-        Mod_SersorPoint_MGC120.Initial_CurvePoint()
+        Mod_SensorPoint_MGC120.Initial_CurvePoint()
     End Sub
 
     ''' <summary>

@@ -1,6 +1,6 @@
 Imports NorleNix
 Imports NorleNix.Common
-Module Mod_SersorPoint_MGC120
+Module Mod_SensorPoint_MGC120
 
 
 	'********************************************************************************
