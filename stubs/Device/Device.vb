@@ -1,4 +1,4 @@
-' Stand-in for the controller (SPEC section 6): a plain Modbus RTU slave on a serial line that
+' Stand-in for the controller: a plain Modbus RTU slave on a serial line that
 ' answers the program's requests from its own state and logs each request on stdout.
 ' Usage: mono Device.exe LINE [SEED]
 ' SEED lines: "register value" sets a holding register, "status n byte" sets status byte n;

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The jobs that talk to the controller stand-in on $MGC120_PORT (J3, J5, J6, J11), and the
+''' The jobs that talk to the controller stand-in on $MGC120_PORT, and the
 ''' exchange's failure paths.
 ''' </summary>
 Public Class ControllerTests
@@ -40,7 +40,7 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
-    Public Sub J3_ChoosingThePortOrUsbConnectsAndShowsTheModule()
+    Public Sub ChoosingThePortOrUsbConnectsAndShowsTheModule()
         For Each choice As String In {Port(), "USB", Port()}
             OnUI(Sub()
                      CurrentMonitorModuleName = "" : CurrentMonitorModuleVer = ""
@@ -54,7 +54,7 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
-    Public Sub J5_ReadLoadsTheControllersConfigurationIntoTheTableAndTheOpenPage()
+    Public Sub ReadLoadsTheControllersConfigurationIntoTheTableAndTheOpenPage()
         SetRegister(Addr_Config_1000 + Config_1000.开机延时, 77)
         SetRegister(Addr_Config_1063 + Config_1063.水温第1个点X, 111)
         Open("Timer")
@@ -71,7 +71,7 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
-    Public Sub J6_WriteSendsTheChangedEntries_ThePasswordOnlyWhenAsked_AndAsksForAnotherPassword()
+    Public Sub WriteSendsTheChangedEntries_ThePasswordOnlyWhenAsked_AndAsksForAnotherPassword()
         Dim password As UInt16 = Addr_Config_1000 + Config_1000.口令, mode As UInt16 = Addr_Config_1000 + Config_1000.上电模式选择
         Open("Module")
         ReadConfiguration()
@@ -117,7 +117,7 @@ Public Class ControllerTests
     End Sub
 
     <Fact>
-    Public Sub J11_MainsVoltageCalibrationBringsTheReadingToTheReference_AndRefusesAFarOne()
+    Public Sub MainsVoltageCalibrationBringsTheReadingToTheReference_AndRefusesAFarOne()
         Open("DataAdjust")
         Dim page As Frm_Calibrate_VoltCurrent = Read(Function() fr)
         Assert.True(WaitFor(Function() page.Label1.Text = "228"))

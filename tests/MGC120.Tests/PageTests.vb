@@ -1,4 +1,4 @@
-''' <summary>The settings pages (J4) and the status and accumulation pages (J9, J10).</summary>
+''' <summary>The settings pages and the status and accumulation pages.</summary>
 Public Class PageTests
 
     Private Shared Function Edit(ByVal name As String) As UserControl.EditConfig_
@@ -15,7 +15,7 @@ Public Class PageTests
     <InlineData("Sensor", Config_1000.液位过低警告值, "EditConfig_2", 20, 30)>
     <InlineData("Input", Config_1000.输入口2输入延时, "EditConfig_6", 35, 120)>
     <InlineData("Output", Config_1000.点火输出设置, "EditConfig_3", 2, 3)>
-    Public Sub J4_PageShowsItsTableEntry_AndAnEditReachesItWhenThePageCloses(ByVal node As String, ByVal entry As Integer, ByVal control As String, ByVal shown As Integer, ByVal edited As Integer)
+    Public Sub PageShowsItsTableEntry_AndAnEditReachesItWhenThePageCloses(ByVal node As String, ByVal entry As Integer, ByVal control As String, ByVal shown As Integer, ByVal edited As Integer)
         Open("TimeAdjust")
         OnUI(Sub() BigConfig_1000.ConfigList(entry).IndataValue = shown)
         Open(node)
@@ -28,7 +28,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J4_SensorTypeChoiceCopiesItsPresetCurve_ButAReadKeepsTheTablesCurve()
+    Public Sub SensorTypeChoiceCopiesItsPresetCurve_ButAReadKeepsTheTablesCurve()
         Dim temp As Config_1063 = Config_1063.水温第1个点X, oil As Config_1063 = Config_1063.油压第1个点X
         Open("TimeAdjust")
         OnUI(Sub()
@@ -66,7 +66,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J9_StatusShowsTheControllersValuesAndFlags_AndItsButtonsStartAndStopTheEngine()
+    Public Sub StatusShowsTheControllersValuesAndFlags_AndItsButtonsStartAndStopTheEngine()
         Open("GenStatus")
         Dim page As Frm_Monitor = Read(Function() fr)
         Dim shown = Function(lv As ListView, name As String) lv.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name).SubItems(1).Text
@@ -92,7 +92,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J10_AccumulationSetWritesRunTimeAndStarts_ButNotWhileAWriteIsPending()
+    Public Sub AccumulationSetWritesRunTimeAndStarts_ButNotWhileAWriteIsPending()
         Open("TimeAdjust")
         Dim page As Frm_TimeAdjust = Read(Function() fr)
         OnUI(Sub()

@@ -1,4 +1,4 @@
-''' <summary>Start, tree and pages, languages, .hgm files, conversion (J1, J2, J7, J8).</summary>
+''' <summary>Start, tree and pages, languages, .hgm files, conversion.</summary>
 Public Class ProgramTests
 
     Private Shared Function Keys(ByVal nodes As TreeNodeCollection) As String
@@ -6,7 +6,7 @@ Public Class ProgramTests
     End Function
 
     <Fact>
-    Public Sub J1_StartShowsTreeWithTheSameKeysInEveryLanguage_AndEachNodeOpensItsPageAlone()
+    Public Sub StartShowsTreeWithTheSameKeysInEveryLanguage_AndEachNodeOpensItsPageAlone()
         OnUI(Sub()
                  Dim trees As New List(Of String)
                  For Each lan As Common._Language In {Common._Language.CHN, Common._Language.TW, Common._Language.EN}
@@ -44,7 +44,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub J2_LanguageMenuSwitchesLanguageTextsAndTree_AndKeepsTheChoice()
+    Public Sub LanguageMenuSwitchesLanguageTextsAndTree_AndKeepsTheChoice()
         OnUI(Sub()
                  Window.MenuEN.PerformClick()
                  Assert.Equal(Common._Language.EN, Common.Language)
@@ -66,7 +66,7 @@ Public Class ProgramTests
     End Function
 
     <Fact>
-    Public Sub J7_SavedFileOpensBackIntoTheTable()
+    Public Sub SavedFileOpensBackIntoTheTable()
         Dim file As String = Path.Combine(Path.GetTempPath(), "mgc120-j7.hgm")
         Open("TimeAdjust")
         Try
@@ -92,7 +92,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub J7_FileRules_OnlyHgmIsSaved_AndAFileWithoutThePasswordFlagLoadsNothing()
+    Public Sub FileRules_OnlyHgmIsSaved_AndAFileWithoutThePasswordFlagLoadsNothing()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "mgc120-rules")
         Directory.CreateDirectory(dir)
         Open("TimeAdjust")
@@ -110,7 +110,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub J8_ConvertWritesNumberedHgmFilesWithTheParsedValues()
+    Public Sub ConvertWritesNumberedHgmFilesWithTheParsedValues()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "mgc120-j8-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Dim source As String = Path.Combine(dir, "conf.txt")
