@@ -56,6 +56,19 @@ Public Class FrmMain
             Timer1.Enabled = True
         End Try
         ShowStatus()
+        If CloseAfterStep Then Close()
+    End Sub
+
+    ''' <summary>
+    ''' A close that arrives while a step runs (Timer1 off) comes inside the step's DoEvents, where
+    ''' Mono loses the end of Application.Run: it waits, and Timer1_Tick closes after the step.
+    ''' </summary>
+    Private CloseAfterStep As Boolean
+
+    Private Sub FrmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Timer1.Enabled Then Exit Sub
+        e.Cancel = True
+        CloseAfterStep = True
     End Sub
 
     Private Sub ShowStatus()
